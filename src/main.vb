@@ -72,7 +72,7 @@ Public Class main
 
         ' ------FOR LOCAL FILE --------------
 
-        If Not UrlIsValid(txt_filepath.Text) Then
+        If txt_filepath.Text <> String.Empty AndAlso Not UrlIsValid(txt_filepath.Text) Then
 
             Try
                 ' GetFullPath resolves a relative path against the current directory and throws on
@@ -237,7 +237,7 @@ Public Class main
                     End If
 
 
-                    If codesnew.IndexOf("Format2") > 0 Then
+                    If codesnew.IndexOf("Format2") >= 0 Then
 
                         codes2 = System.Text.RegularExpressions.Regex.Split(codes2, "Format2")(1)
                         Dim number As String

@@ -60,6 +60,18 @@ Public Class WebTests
     End Sub
 
     <Fact>
+    Sub Donate_and_the_Facebook_image_open_Internet_Explorer()
+        Dim donate As String = youtube_video_downloader.My.MyProject.Application.Info.DirectoryPath & "/donate/donate.html"
+        Using form = Ui.Started()
+            Ui.Click(form.LinkLabel4)
+            Assert.True(Opened("iexplore.exe", donate))
+            Assert.True(File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "donate/donate.html")))
+            Ui.Click(form.PictureBox4)
+            Assert.True(Opened("iexplore.exe", "http://www.facebook.com/pages/"))
+        End Using
+    End Sub
+
+    <Fact>
     Sub Show_Files_opens_the_download_folder_in_Explorer()
         Using form = Ui.Started()
             form.btn_browsefiles.PerformClick()

@@ -7,7 +7,6 @@ Public Class converter
 
     Dim fpath As String
     Dim conversion As String
-    Dim format As String
     Dim videotitle As String
     Private WithEvents worker As New System.ComponentModel.BackgroundWorker
 
@@ -15,7 +14,6 @@ Public Class converter
         InitializeComponent()
         Me.fpath = fpath
         Me.conversion = conversion
-        Me.format = format
         Me.videotitle = videotitle
     End Sub
 
@@ -54,12 +52,7 @@ Public Class converter
                 Return
         End Select
         Try
-            ' The download folder is the first line of settings/settings.txt, as Show Files reads it.
-            Dim reader As New System.IO.StreamReader("settings/settings.txt")
-            Dim folder As String = reader.ReadLine()
-            reader.Close()
-            System.IO.Directory.CreateDirectory(folder)
-            Dim output As String = System.IO.Path.Combine(folder, videotitle + "." + ext)
+            Dim output As String = System.IO.Path.Combine(DownloadFolder(), videotitle + "." + ext)
             lbl_status.Text = "Converting to " + output
             ProgressBar1.Style = ProgressBarStyle.Marquee
             worker.RunWorkerAsync("-nostdin -loglevel error -y -i """ + fpath + """ " + options + " """ + output + """")
@@ -67,6 +60,18 @@ Public Class converter
             lbl_status.Text = "Conversion failed: " + ex.Message
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The download folder, made when it is missing: the first line of settings/settings.txt, as Show
+    ''' Files reads it. The downloader saves into it too.
+    ''' </summary>
+    Friend Shared Function DownloadFolder() As String
+        Dim reader As New System.IO.StreamReader("settings/settings.txt")
+        Dim folder As String = reader.ReadLine()
+        reader.Close()
+        System.IO.Directory.CreateDirectory(folder)
+        Return folder
+    End Function
 
     Private Sub worker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles worker.DoWork
         Dim ffmpeg As New System.Diagnostics.ProcessStartInfo("ffmpeg", CStr(e.Argument))

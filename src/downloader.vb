@@ -23,12 +23,7 @@ Public Class downloader
 
     Private Sub downloader_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' The download folder is the first line of settings/settings.txt, as Show Files reads it.
-            Dim reader As New System.IO.StreamReader("settings/settings.txt")
-            Dim folder As String = reader.ReadLine()
-            reader.Close()
-            System.IO.Directory.CreateDirectory(folder)
-            file = System.IO.Path.Combine(folder, videotitle + "." + format)
+            file = System.IO.Path.Combine(converter.DownloadFolder(), videotitle + "." + format)
             lbl_status.Text = "Downloading " + videotitle + "." + format
             ' An empty path, left by a quality text that main does not list, throws here.
             client.DownloadFileAsync(New Uri(path), file)

@@ -124,10 +124,12 @@ Public Class main
                     rtxt_1.Text = code
                 Catch ex As Exception
                     MessageBox.Show("Error In retreiving code")
+                    rtxt_1.Text = String.Empty
 
                 End Try
             End If
 
+            Try
             ' --------------FOR YOUTUBE------------
 
             If line.IndexOf("youtube.com/watch") > 0 Then
@@ -136,7 +138,7 @@ Public Class main
                 k = n
                 ' Split returns a single element when the marker is missing, so indexing (1)
                 ' throws. Every site block below relies on its markers being present in the
-                ' fetched page.
+                ' fetched page, and the Catch after them reports a page without them.
                 k = System.Text.RegularExpressions.Regex.Split(k, "'TWITTER_VIDEO_TITLE': """)(1)
                 Dim titleLenght As Integer
                 titleLenght = k.IndexOf(""",", 1)
@@ -644,7 +646,7 @@ Public Class main
                 z = z.Replace("&#8216;", "'")
                 z = z.Replace("&#8217;", " '")
                 z = z.Replace("&#8218;", "‚")
-                z = z.Replace("&#8220;", "")
+                z = z.Replace("&#8220;", """")
                 z = z.Replace("&#8221;", """")
                 z = z.Replace("&#8222;", "„")
                 z = z.Replace("&#8224;", "†")
@@ -653,7 +655,7 @@ Public Class main
                 z = z.Replace("&#8230;", "…")
                 z = z.Replace("&#8240;", "‰")
                 z = z.Replace("&#8364;", "€")
-                z = z.Replace("&#8482", "™")
+                z = z.Replace("&#8482;", "™")
 
 
                 vidtitle.Text = z.ToString()
@@ -1052,6 +1054,9 @@ Public Class main
                 Label11.Text = l
 
             End If
+            Catch ex As Exception
+                MessageBox.Show("No video found on this page")
+            End Try
 
         End If
 
@@ -1088,6 +1093,10 @@ Public Class main
             Dim req As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(url)
             resp = req.GetResponse()
             respStatus = True
+        Catch ex As System.Net.WebException When ex.Response IsNot Nothing OrElse ex.Status = System.Net.WebExceptionStatus.Timeout
+            ' The server answered with an error status or not in time: still a web address.
+            resp = ex.Response
+            respStatus = True
         Catch
             respStatus = False
         Finally
@@ -1119,7 +1128,7 @@ Public Class main
 
 
         ' The button is disabled at once so a second click cannot start another download. It is
-        ' enabled again only by a new selection in cmb_quality.
+        ' enabled again by a new selection in cmb_quality, or when no output format was chosen.
         btn_download.Enabled = False
 
 
@@ -1334,6 +1343,7 @@ Public Class main
 
         If cmb_format.Text = "" Then
             MessageBox.Show("Please select an output format")
+            btn_download.Enabled = True
             Return
         End If
 
@@ -1366,10 +1376,12 @@ Public Class main
 
     Private Sub btn_browsefiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_browsefiles.Click
         ' The path is relative to the current working directory, and its first line is the folder
-        ' opened in Explorer. A missing file throws here.
-        Dim file = New System.IO.StreamReader("settings/settings.txt")
-        showfilespath = file.ReadLine
-        file.Close()
+        ' opened in Explorer. Without the file, the folder opened last, if any, is opened again.
+        If System.IO.File.Exists("settings/settings.txt") Then
+            Dim file = New System.IO.StreamReader("settings/settings.txt")
+            showfilespath = file.ReadLine
+            file.Close()
+        End If
 
         System.Diagnostics.Process.Start("explorer.exe", showfilespath)
 
@@ -1394,6 +1406,7 @@ Public Class main
         videotitle = videotitle.Replace(".flv", "")
         videotitle = videotitle.Replace(".mp4", "")
         videotitle = videotitle.Replace(".m4p", "")
+        videotitle = videotitle.Replace(".wmv", "")
         conversion = cmb_format.Text
 
         fpath = txt_filepath.Text
@@ -1430,6 +1443,7 @@ Public Class main
             Dim d As String
             d = WebBrowser1.DocumentText
 
+            Try
             If d.IndexOf("video_id"", """) >= 0 Then
 
                 Dim h As String
@@ -1501,6 +1515,9 @@ Public Class main
                 End If
 
             End If
+            Catch ex As Exception
+                MessageBox.Show("No video found on this page")
+            End Try
 
 
             plzwait.Text = "..."
@@ -1619,11 +1636,12 @@ Public Class main
     End Sub
 
     Private Sub BackgroundWorker2_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
-        Timer1.Stop()
+        ' The timer and the banner belong to the UI thread, so they are changed there.
+        Me.Invoke(New MethodInvoker(AddressOf Timer1.Stop))
         checker = False
 
         If Not connected Then
-            PictureBox3.Image = My.Resources.alertpay
+            Me.Invoke(New MethodInvoker(Sub() PictureBox3.Image = My.Resources.alertpay))
         Else
             Dim request As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create("http://banners.example/p/banners.html")
             request.Method = "GET"
@@ -1631,6 +1649,7 @@ Public Class main
             Dim sr As New System.IO.StreamReader(response.GetResponseStream())
             Dim html As String = String.Empty
             html = sr.ReadToEnd()
+            response.Close()
 
             Dim banners As String
             banners = html
@@ -1669,7 +1688,7 @@ Public Class main
         Dim client As System.Net.WebClient
 
         If Not connected Then
-            PictureBox3.Image = My.Resources.alertpay
+            Me.Invoke(New MethodInvoker(Sub() PictureBox3.Image = My.Resources.alertpay))
             imagelink = "https://www.alertpay.com/?ACCOUNT_ID_PLACEHOLDER"
         Else
             Try
@@ -1678,12 +1697,12 @@ Public Class main
                 ' banner and starts a connectivity check.
                 data = client.DownloadData(imagepath)
                 ms = New System.IO.MemoryStream(data)
-                PictureBox3.Image = New System.Drawing.Bitmap(ms)
+                Me.Invoke(New MethodInvoker(Sub() PictureBox3.Image = New System.Drawing.Bitmap(ms)))
             Catch ex As Exception
                 If Not BackgroundWorker1.IsBusy Then
                     BackgroundWorker1.RunWorkerAsync()
                 End If
-                PictureBox3.Image = My.Resources.alertpay
+                Me.Invoke(New MethodInvoker(Sub() PictureBox3.Image = My.Resources.alertpay))
                 imagelink = "https://www.alertpay.com/?ACCOUNT_ID_PLACEHOLDER"
             End Try
         End If

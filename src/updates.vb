@@ -7,12 +7,13 @@ Public Class updates
         Try
             Dim hwrequest As HttpWebRequest = WebRequest.Create(url)
             hwrequest.Method = "GET"
-            Dim hwresponse As HttpWebResponse = hwrequest.GetResponse()
-            Dim sr As StreamReader = New StreamReader(hwresponse.GetResponseStream())
-            Dim htmlSource As String = String.Empty
-            htmlSource = sr.ReadToEnd()
-            hwresponse.Close()
-            Return htmlSource
+            Using hwresponse As HttpWebResponse = hwrequest.GetResponse()
+                Dim sr As StreamReader = New StreamReader(hwresponse.GetResponseStream())
+                Dim htmlSource As String = String.Empty
+                htmlSource = sr.ReadToEnd()
+                hwresponse.Close()
+                Return htmlSource
+            End Using
         Catch ex As Exception
             RichTextBox1.Text = "Connection failed"
         End Try

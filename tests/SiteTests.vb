@@ -30,10 +30,12 @@ Public Class SiteTests
         End Using
     End Sub
 
+    Private Const OneStream As String = "'TWITTER_VIDEO_TITLE': ""One"", flashvars=""fmt_url_map=18%7Chttp%3A%2F%2Fy.example%2F18&amp;"" " &
+        "src=""p?&fmt_url_map=18%7Chttp%3A%2F%2Fy.example%2F18%3Fa%3D1&csi_page=1"""
+
     <Fact>
     Sub YouTube_with_one_stream_lists_it()
-        Using form = Checked("youtube.com/watch?v=2", "'TWITTER_VIDEO_TITLE': ""One"", flashvars=""fmt_url_map=18%7Chttp%3A%2F%2Fy.example%2F18&amp;"" " &
-                             "src=""p?&fmt_url_map=18%7Chttp%3A%2F%2Fy.example%2F18%3Fa%3D1&csi_page=1""")
+        Using form = Checked("youtube.com/watch?v=2", OneStream)
             Assert.Equal("One", form.vidtitle.Text)
             Assert.Equal({"flv-Low Quality - 320x240"}, Listed(form))
             Assert.Equal("http://y.example/18?a=1", form.Label3.Text)
@@ -115,6 +117,23 @@ Public Class SiteTests
             Assert.Equal(title, form.vidtitle.Text)
             Assert.Equal({entry}, Listed(form))
             Assert.Equal(url, form.Label11.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub A_page_without_its_markers_or_that_fails_to_load_lists_nothing()
+        Using form = Ui.Started()
+            form.txt_filepath.Text = Ui.Page(Ui.Local("youtube.com/watch?v=3"), "<p>a new layout</p>")
+            Assert.Equal("No video found on this page", Ui.Message(AddressOf form.btn_detectformats.PerformClick))
+            Assert.Empty(Listed(form))
+        End Using
+        ' An address with www and no scheme passes the address check but not the fetch; the page
+        ' checked before it listed a stream.
+        Using form = Checked("youtube.com/watch?v=2", OneStream)
+            Assert.Equal({"flv-Low Quality - 320x240"}, Listed(form))
+            form.txt_filepath.Text = Ui.Page("http://www.youtube.com/watch?v=4", "a page").Substring(7)
+            Assert.Equal("Error In retreiving code" & vbLf & "No video found on this page", Ui.Message(AddressOf form.btn_detectformats.PerformClick))
+            Assert.Empty(Listed(form))
         End Using
     End Sub
 

@@ -44,6 +44,18 @@ Public Class StartTests
             Assert.Equal(chosen, InSettings(form, Function(s) s.txt_folderpath.Text).Trim())
             InSettings(form, Function(s) Pick(s, "elsewhere", s.btn_cancel))
             Assert.Equal(chosen, File.ReadAllText("settings/settings.txt").Trim())
+            ' Cancel in the folder dialog that Browse opens keeps the folder shown.
+            Assert.Equal(chosen, InSettings(form, Function(s) Ui.Modal(AddressOf s.btn_browse.PerformClick, Function(f) "") & s.txt_folderpath.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub Settings_opens_without_a_settings_file_and_Ok_writes_one()
+        Using form = Ui.Started()
+            File.Delete("settings/settings.txt")
+            Assert.Equal("", InSettings(form, Function(s) s.txt_folderpath.Text))
+            InSettings(form, Function(s) Pick(s, Ui.Downloads, s.btn_ok))
+            Assert.Equal(Ui.Downloads, File.ReadAllText("settings/settings.txt").Trim())
         End Using
     End Sub
 

@@ -18,6 +18,8 @@ Module Ui
 
     Sub Setup()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        ' A control touched from a worker thread then throws, as it does on Windows.
+        Control.CheckForIllegalCrossThreadCalls = True
         Directory.CreateDirectory(Path.Combine(Root, "settings"))
         Directory.CreateDirectory(Web)
         Environment.CurrentDirectory = Root
@@ -115,32 +117,31 @@ Module Ui
 
     ''' <summary>
     ''' Runs act, which opens a modal window, and gives what read takes from that window before it
-    ''' is closed.
+    ''' is closed; with every, from each window that act opens, one a line.
     ''' </summary>
-    Function Modal(ByVal act As Action, ByVal read As Func(Of Form, String)) As String
-        Dim seen As String = Nothing
+    Function Modal(ByVal act As Action, ByVal read As Func(Of Form, String), Optional ByVal every As Boolean = False) As String
+        Dim seen As New List(Of String)
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If f.Modal Then
-                                           timer.Stop()
-                                           seen = read(f)
-                                           f.Close()
-                                           Exit For
-                                       End If
-                                   Next
+                                   ' The last modal window is the newest, above the one that opened it.
+                                   Dim top As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                   If top IsNot Nothing Then
+                                       timer.Enabled = every
+                                       seen.Add(read(top))
+                                       top.Close()
+                                   End If
                                End Sub
         timer.Start()
         act()
         timer.Dispose()
-        Return seen
+        Return If(seen.Count = 0, Nothing, String.Join(vbLf, seen))
     End Function
 
     ''' <summary>
-    ''' The text of the message box that act shows.
+    ''' The texts of the message boxes that act shows, one a line.
     ''' </summary>
     Function Message(ByVal act As Action) As String
-        Return Modal(act, Function(f) CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+        Return Modal(act, Function(f) CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)), True)
     End Function
 
     ''' <summary>

@@ -60,6 +60,18 @@ Public Class WebTests
     End Sub
 
     <Fact>
+    Sub Offline_the_bundled_banner_shows_and_the_checks_stop()
+        Ui.Setup()
+        Using form As New main()
+            form.Timer1.Interval = 100
+            form.PictureBox3.Image = Nothing
+            form.Show()
+            Assert.True(Ui.Until(Function() form.PictureBox3.Image IsNot Nothing, 20))
+            Assert.False(form.Timer1.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Sub Donate_and_the_Facebook_image_open_Internet_Explorer()
         Dim donate As String = youtube_video_downloader.My.MyProject.Application.Info.DirectoryPath & "/donate/donate.html"
         Using form = Ui.Started()
@@ -74,6 +86,11 @@ Public Class WebTests
     <Fact>
     Sub Show_Files_opens_the_download_folder_in_Explorer()
         Using form = Ui.Started()
+            form.btn_browsefiles.PerformClick()
+            Assert.True(Opened("explorer.exe", Ui.Downloads))
+            ' Without a settings file it opens the folder it opened last.
+            File.Delete(Ui.Opens)
+            File.Delete("settings/settings.txt")
             form.btn_browsefiles.PerformClick()
             Assert.True(Opened("explorer.exe", Ui.Downloads))
         End Using

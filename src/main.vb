@@ -53,7 +53,7 @@ Public Class main
     ''' as a local file or as a page address and fills cmb_quality for each supported site that the
     ''' address contains.
     ''' </summary>
-    Private Sub btn_download_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_detectformats.Click
+    Private Sub btn_detectformats_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_detectformats.Click
 
         cmb_quality.Items.Clear()
         Label1.Text = ""
@@ -231,7 +231,7 @@ Public Class main
                         codes1 = codes1.Replace("%3A", ":")
                         codes1 = codes1.Replace("%26", "&")
                         Label1.Text = codes1
-                        ' This text must match the string compared in btn_download_Click_1
+                        ' This text must match the string compared in btn_download_Click
                         ' exactly, because that handler finds the URL, here Label1, from the
                         ' selected text.
                         cmb_quality.Items.Add("flv-High Quality - 640x380")
@@ -1124,7 +1124,7 @@ Public Class main
 
     End Sub
 
-    Private Sub btn_download_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_download.Click
+    Private Sub btn_download_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_download.Click
 
 
         ' The button is disabled at once so a second click cannot start another download. It is

@@ -60,8 +60,8 @@ Partial Class main
         Me.ComboBox1 = New System.Windows.Forms.ComboBox
         Me.BackgroundWorker3 = New System.ComponentModel.BackgroundWorker
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
-        Me.cmb_links = New System.Windows.Forms.ComboBox
         Me.cmb_images = New System.Windows.Forms.ComboBox
+        Me.cmb_links = New System.Windows.Forms.ComboBox
         Me.PictureBox3 = New System.Windows.Forms.PictureBox
         Me.PictureBox4 = New System.Windows.Forms.PictureBox
         Me.PictureBox2 = New System.Windows.Forms.PictureBox
@@ -411,23 +411,23 @@ Partial Class main
         '
         Me.Timer2.Interval = 30000
         '
-        'cmb_links
-        '
-        Me.cmb_links.FormattingEnabled = True
-        Me.cmb_links.Location = New System.Drawing.Point(313, 204)
-        Me.cmb_links.Name = "cmb_links"
-        Me.cmb_links.Size = New System.Drawing.Size(121, 21)
-        Me.cmb_links.TabIndex = 27
-        Me.cmb_links.Visible = False
-        '
         'cmb_images
         '
         Me.cmb_images.FormattingEnabled = True
-        Me.cmb_images.Location = New System.Drawing.Point(159, 204)
+        Me.cmb_images.Location = New System.Drawing.Point(313, 204)
         Me.cmb_images.Name = "cmb_images"
         Me.cmb_images.Size = New System.Drawing.Size(121, 21)
-        Me.cmb_images.TabIndex = 28
+        Me.cmb_images.TabIndex = 27
         Me.cmb_images.Visible = False
+        '
+        'cmb_links
+        '
+        Me.cmb_links.FormattingEnabled = True
+        Me.cmb_links.Location = New System.Drawing.Point(159, 204)
+        Me.cmb_links.Name = "cmb_links"
+        Me.cmb_links.Size = New System.Drawing.Size(121, 21)
+        Me.cmb_links.TabIndex = 28
+        Me.cmb_links.Visible = False
         '
         'PictureBox3
         '
@@ -512,8 +512,8 @@ Partial Class main
         Me.ClientSize = New System.Drawing.Size(467, 178)
         Me.Controls.Add(Me.LinkLabel4)
         Me.Controls.Add(Me.LinkLabel3)
-        Me.Controls.Add(Me.cmb_images)
         Me.Controls.Add(Me.cmb_links)
+        Me.Controls.Add(Me.cmb_images)
         Me.Controls.Add(Me.ComboBox1)
         Me.Controls.Add(Me.PictureBox3)
         Me.Controls.Add(Me.LinkLabel2)
@@ -600,8 +600,8 @@ Partial Class main
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents BackgroundWorker3 As System.ComponentModel.BackgroundWorker
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
-    Friend WithEvents cmb_links As System.Windows.Forms.ComboBox
     Friend WithEvents cmb_images As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_links As System.Windows.Forms.ComboBox
     Friend WithEvents LinkLabel3 As System.Windows.Forms.LinkLabel
     Friend WithEvents LinkLabel4 As System.Windows.Forms.LinkLabel
 

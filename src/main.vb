@@ -15,7 +15,7 @@ Public Class main
     Dim videotitle As String
     Dim fpath As String
     ''' <summary>
-    ''' Index of the next banner in cmb_links and cmb_images.
+    ''' Index of the next banner in cmb_images and cmb_links.
     ''' </summary>
     Dim counter As Integer = 0
     Dim imagepath As String = ""
@@ -1568,22 +1568,22 @@ Public Class main
             If Not BackgroundWorker1.IsBusy Then
                 BackgroundWorker1.RunWorkerAsync()
             End If
-        ElseIf connected AndAlso cmb_links.Items.Count = 0 AndAlso cmb_images.Items.Count = 0 Then
+        ElseIf connected AndAlso cmb_images.Items.Count = 0 AndAlso cmb_links.Items.Count = 0 Then
             If Not BackgroundWorker2.IsBusy Then
                 BackgroundWorker2.RunWorkerAsync()
             End If
-        ElseIf connected AndAlso cmb_links.Items.Count > 0 AndAlso cmb_images.Items.Count > 0 Then
+        ElseIf connected AndAlso cmb_images.Items.Count > 0 AndAlso cmb_links.Items.Count > 0 Then
             ' Worked example with three banners: ticks pick indexes 0, 1 and 2. The next tick,
             ' with counter = 3, resets it without picking, so banner 2 is fetched again and stays
             ' up for a second 30 s interval.
-            If counter = cmb_links.Items.Count Then
+            If counter = cmb_images.Items.Count Then
                 counter = 0
             Else
-                ' cmb_links holds the image addresses that BackgroundWorker3 downloads, and
-                ' cmb_images holds the click targets. They pair by index, so the feed must list as
+                ' cmb_images holds the image addresses that BackgroundWorker3 downloads, and
+                ' cmb_links holds the click targets. They pair by index, so the feed must list as
                 ' many links as banners.
-                imagepath = CStr(cmb_links.Items(counter))
-                imagelink = CStr(cmb_images.Items(counter))
+                imagepath = CStr(cmb_images.Items(counter))
+                imagelink = CStr(cmb_links.Items(counter))
                 counter += 1
             End If
             If Not BackgroundWorker3.IsBusy Then
@@ -1595,7 +1595,7 @@ Public Class main
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' checker is cleared by the first BackgroundWorker2 run, so later connectivity checks do
         ' not fetch the feed again.
-        If checker AndAlso cmb_links.Items.Count = 0 AndAlso cmb_images.Items.Count = 0 Then
+        If checker AndAlso cmb_images.Items.Count = 0 AndAlso cmb_links.Items.Count = 0 Then
             If Not BackgroundWorker2.IsBusy Then
                 BackgroundWorker2.RunWorkerAsync()
             End If
@@ -1665,7 +1665,7 @@ Public Class main
             For Each banner As String In bannerlist
                 ' links and images hand each item to the UI thread, because the combo boxes belong
                 ' to it.
-                links(banner)
+                images(banner)
             Next
 
             Dim adlinks As String
@@ -1677,7 +1677,7 @@ Public Class main
             adlinks = adlinks.Remove(number1, adlinks.Length - number1)
             Dim linklist As String() = adlinks.Split("*"c)
             For Each adlink As String In linklist
-                images(adlink)
+                links(adlink)
             Next
         End If
     End Sub
@@ -1708,22 +1708,22 @@ Public Class main
         End If
     End Sub
 
-    Private Sub links(ByVal text As String)
-        ' Invoke blocks the worker until the UI thread has added the item.
-        If cmb_links.InvokeRequired Then
-            Dim callback As New SetTextCallback(AddressOf links)
-            Me.Invoke(callback, New Object() {text})
-        Else
-            cmb_links.Items.Add(text)
-        End If
-    End Sub
-
     Private Sub images(ByVal text As String)
+        ' Invoke blocks the worker until the UI thread has added the item.
         If cmb_images.InvokeRequired Then
             Dim callback As New SetTextCallback(AddressOf images)
             Me.Invoke(callback, New Object() {text})
         Else
             cmb_images.Items.Add(text)
+        End If
+    End Sub
+
+    Private Sub links(ByVal text As String)
+        If cmb_links.InvokeRequired Then
+            Dim callback As New SetTextCallback(AddressOf links)
+            Me.Invoke(callback, New Object() {text})
+        Else
+            cmb_links.Items.Add(text)
         End If
     End Sub
 

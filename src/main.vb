@@ -143,7 +143,7 @@ Public Class main
                 Dim titleLenght As Integer
                 titleLenght = k.IndexOf(""",", 1)
                 k = k.Remove(titleLenght, k.Length - titleLenght)
-                vidtitle.Text = k.ToString()
+                vidtitle.Text = k
 
                 Dim a As Integer
                 a = 0
@@ -396,7 +396,7 @@ Public Class main
                     Dim titleLenght As Integer
                     titleLenght = jk.IndexOf("""><img", 1)
                     jk = jk.Remove(titleLenght, jk.Length - titleLenght)
-                    vidtitle.Text = jk.ToString()
+                    vidtitle.Text = jk
 
                     Dim codes As String
                     codes = n
@@ -442,7 +442,7 @@ Public Class main
                 Dim titleLenght As Integer
                 titleLenght = c.IndexOf(" - Bing Videos</title>", 1)
                 c = c.Remove(titleLenght, c.Length - titleLenght)
-                vidtitle.Text = c.ToString()
+                vidtitle.Text = c
 
                 If n.IndexOf("formatCode: 101, url:") >= 0 Then
                     Dim rr As String
@@ -658,7 +658,7 @@ Public Class main
                 z = z.Replace("&#8482;", "™")
 
 
-                vidtitle.Text = z.ToString()
+                vidtitle.Text = z
 
                 If n.IndexOf("formatCode: 101, url:") >= 0 Then
                     Dim k As String
@@ -828,7 +828,7 @@ Public Class main
                 nm = turn
                 nm = nm.IndexOf("</h1>", 1)
                 turn = turn.Remove(nm, turn.Length - nm)
-                vidtitle.Text = turn.ToString()
+                vidtitle.Text = turn
 
                 Dim codes As String
                 codes = n
@@ -862,7 +862,7 @@ Public Class main
                 nm = turn
                 nm = nm.IndexOf("</title>", 1)
                 turn = turn.Remove(nm, turn.Length - nm)
-                vidtitle.Text = turn.ToString()
+                vidtitle.Text = turn
 
                 Dim codes As String
                 codes = n
@@ -888,7 +888,7 @@ Public Class main
                 nm = l
                 nm = nm.IndexOf("</title>", 1)
                 l = l.Remove(nm, l.Length - nm)
-                vidtitle.Text = l.ToString()
+                vidtitle.Text = l
 
                 If n.IndexOf("highDefinitionMP4") >= 0 Then
                     Dim codes As String
@@ -980,7 +980,7 @@ Public Class main
                 Dim titleLenght As Integer
                 titleLenght = l.IndexOf("</title>", 1)
                 l = l.Remove(titleLenght, l.Length - titleLenght)
-                vidtitle.Text = l.ToString()
+                vidtitle.Text = l
 
                 Dim k As String
                 k = s
@@ -1006,7 +1006,7 @@ Public Class main
                 Dim titleLenght As Integer
                 titleLenght = k.IndexOf(" - XNXX.COM</title>", 1)
                 k = k.Remove(titleLenght, k.Length - titleLenght)
-                vidtitle.Text = k.ToString()
+                vidtitle.Text = k
 
                 Dim l As String
                 l = y
@@ -1038,7 +1038,7 @@ Public Class main
                 Dim titleLenght As Integer
                 titleLenght = k.IndexOf("</title>", 1)
                 k = k.Remove(titleLenght, k.Length - titleLenght)
-                vidtitle.Text = k.ToString()
+                vidtitle.Text = k
 
                 Dim l As String
                 l = x
@@ -1455,7 +1455,7 @@ Public Class main
                 Dim titleLenght As Integer
                 titleLenght = k.IndexOf("</title>", 1)
                 k = k.Remove(titleLenght, k.Length - titleLenght)
-                vidtitle.Text = k.ToString()
+                vidtitle.Text = k
 
                 ' Pages without highqual_src and lowqual_src fall back to video_src, which is
                 ' offered as the low-quality entry.

@@ -1388,12 +1388,10 @@ Public Class main
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Dim aboutsoftware = New about()
         about.ShowDialog()
     End Sub
 
     Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
-        Dim softwareupdates = New updates()
         updates.ShowDialog()
     End Sub
 

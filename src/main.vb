@@ -152,14 +152,10 @@ Public Class main
                 Dim counter As Integer
                 counter = 0
                 n = System.Text.RegularExpressions.Regex.Split(n, "fmt_url_map=")(1)
-                Dim int As String
-                int = n
-                ' The index is kept in a String and turned back into an Integer when passed to
-                ' Remove, and the blocks below repeat this pattern. IndexOf starts at 1, so a
-                ' marker at position 0 is skipped. When no marker is found it returns -1, and
-                ' Remove then throws, so an empty value whose end marker sits at index 0 also
-                ' throws.
-                int = int.IndexOf("&amp;", 1)
+                ' Here and in the blocks below, IndexOf starts at 1, so a marker at position 0 is
+                ' skipped. When no marker is found it returns -1, and Remove then throws, so an
+                ' empty value whose end marker sits at index 0 also throws.
+                Dim int As Integer = n.IndexOf("&amp;", 1)
                 n = n.Remove(int, n.Length - int)
 
 
@@ -216,9 +212,7 @@ Public Class main
                     If codesnew.IndexOf("Format1") >= 0 Then
 
                         codes1 = System.Text.RegularExpressions.Regex.Split(codes1, "Format1")(1)
-                        Dim number As String
-                        number = codes1
-                        number = number.IndexOf("%2C", 1)
+                        Dim number As Integer = codes1.IndexOf("%2C", 1)
                         codes1 = codes1.Remove(number, codes1.Length - number)
                         ' Because "%25" is decoded first, a doubly encoded sequence decodes twice:
                         ' "%252F" becomes "%2F" and then "/". Some blocks below decode "%2C"
@@ -242,9 +236,7 @@ Public Class main
                     If codesnew.IndexOf("Format2") >= 0 Then
 
                         codes2 = System.Text.RegularExpressions.Regex.Split(codes2, "Format2")(1)
-                        Dim number As String
-                        number = codes2
-                        number = number.IndexOf("%2C", 1)
+                        Dim number As Integer = codes2.IndexOf("%2C", 1)
                         codes2 = codes2.Remove(number, codes2.Length - number)
                         codes2 = codes2.Replace("%2C", ",")
                         codes2 = codes2.Replace("%25", "%")
@@ -261,9 +253,7 @@ Public Class main
                     If codesnew.IndexOf("Format3") >= 0 Then
 
                         codes3 = System.Text.RegularExpressions.Regex.Split(codes3, "Format3")(1)
-                        Dim number As String
-                        number = codes3
-                        number = number.IndexOf("%2C", 1)
+                        Dim number As Integer = codes3.IndexOf("%2C", 1)
                         codes3 = codes3.Remove(number, codes3.Length - number)
                         codes3 = codes3.Replace("%25", "%")
                         codes3 = codes3.Replace("%2C", ",")
@@ -281,9 +271,7 @@ Public Class main
                     If codesnew.IndexOf("Format4") >= 0 Then
 
                         codes4 = System.Text.RegularExpressions.Regex.Split(codes4, "Format4")(1)
-                        Dim number As String
-                        number = codes4
-                        number = number.IndexOf("%2C", 1)
+                        Dim number As Integer = codes4.IndexOf("%2C", 1)
                         codes4 = codes4.Remove(number, codes4.Length - number)
                         codes4 = codes4.Replace("%25", "%")
                         codes4 = codes4.Replace("%2C", ",")
@@ -301,9 +289,7 @@ Public Class main
                     If codesnew.IndexOf("Format5") >= 0 Then
 
                         codes5 = System.Text.RegularExpressions.Regex.Split(codes5, "Format5")(1)
-                        Dim number As String
-                        number = codes5
-                        number = number.IndexOf("%2C", 1)
+                        Dim number As Integer = codes5.IndexOf("%2C", 1)
                         codes5 = codes5.Remove(number, codes5.Length - number)
                         codes5 = codes5.Replace("%2C", ",")
                         codes5 = codes5.Replace("%25", "%")
@@ -321,9 +307,7 @@ Public Class main
                     If codesnew.IndexOf("Format6") >= 0 Then
 
                         codes6 = System.Text.RegularExpressions.Regex.Split(codes6, "Format6")(1)
-                        Dim number As String
-                        number = codes6
-                        number = number.IndexOf("%2C", 1)
+                        Dim number As Integer = codes6.IndexOf("%2C", 1)
                         codes6 = codes6.Remove(number, codes6.Length - number)
                         codes6 = codes6.Replace("%2C", ",")
                         codes6 = codes6.Replace("%25", "%")
@@ -349,16 +333,12 @@ Public Class main
                         n = System.Text.RegularExpressions.Regex.Split(n, "&fmt_url_map")(1)
 
                         ax = System.Text.RegularExpressions.Regex.Split(n, "=")(1)
-                        Dim cx As String
-                        cx = ax
-                        cx = cx.IndexOf("http", 1)
+                        Dim cx As Integer = ax.IndexOf("http", 1)
                         ax = ax.Remove(cx, ax.Length - cx)
                         ' Example: "=18%7Chttp%3A%2F%2F..." gives ax = "18%7C", and removing
                         ' "=18%7C" leaves n starting at "http%3A%2F%2F".
                         n = n.Replace("=" + ax, "")
-                        Dim ay As String
-                        ay = n
-                        ay = ay.IndexOf("&csi_page", 1)
+                        Dim ay As Integer = n.IndexOf("&csi_page", 1)
                         ' The single entry ends where "&csi_page" starts.
                         n = n.Remove(ay, n.Length - ay)
                         n = n.Replace("%25", "%")
@@ -401,9 +381,7 @@ Public Class main
                     Dim codes As String
                     codes = n
                     codes = System.Text.RegularExpressions.Regex.Split(codes, "hd.file=")(1)
-                    Dim number As String
-                    number = codes
-                    number = number.IndexOf("&drelated.dposition=", 1)
+                    Dim number As Integer = codes.IndexOf("&drelated.dposition=", 1)
                     codes = codes.Remove(number, codes.Length - number)
                     cmb_quality.Items.Add("flv-Low Quality-kalam")
                     Label7.Text = codes
@@ -411,9 +389,7 @@ Public Class main
                     Dim code As String
                     code = n
                     code = System.Text.RegularExpressions.Regex.Split(code, "value=""file=")(1)
-                    Dim number1 As String
-                    number1 = code
-                    number1 = number1.IndexOf("&image=http", 1)
+                    Dim number1 As Integer = code.IndexOf("&image=http", 1)
                     code = code.Remove(number1, code.Length - number1)
                     cmb_quality.Items.Add("flv-High Quality-kalam")
                     Label8.Text = code
@@ -448,9 +424,7 @@ Public Class main
                     Dim rr As String
                     rr = n
                     rr = System.Text.RegularExpressions.Regex.Split(rr, "formatCode: 101, url:")(1)
-                    Dim gg As String
-                    gg = rr
-                    gg = gg.IndexOf("'},", 1)
+                    Dim gg As Integer = rr.IndexOf("'},", 1)
                     rr = rr.Remove(gg, rr.Length - gg)
                     rr = rr.Replace(" '", "")
                     rr = rr.Replace("\x2f", "/")
@@ -472,9 +446,7 @@ Public Class main
                     Dim zz As String
                     zz = n
                     zz = System.Text.RegularExpressions.Regex.Split(zz, "formatCode: 102, url:")(1)
-                    Dim we As String
-                    we = zz
-                    we = we.IndexOf("'},", 1)
+                    Dim we As Integer = zz.IndexOf("'},", 1)
                     zz = zz.Remove(we, zz.Length - we)
                     zz = zz.Replace(" '", "")
                     zz = zz.Replace("\x2f", "/")
@@ -498,9 +470,7 @@ Public Class main
                         Dim oo As String
                         oo = n
                         oo = System.Text.RegularExpressions.Regex.Split(oo, "formatCode: 103, url:")(1)
-                        Dim qw As String
-                        qw = oo
-                        qw = qw.IndexOf("'},", 1)
+                        Dim qw As Integer = oo.IndexOf("'},", 1)
                         oo = oo.Remove(qw, oo.Length - qw)
                         oo = oo.Replace(" '", "")
                         oo = oo.Replace("\x2f", "/")
@@ -520,9 +490,7 @@ Public Class main
                         Dim xx As String
                         xx = n
                         xx = System.Text.RegularExpressions.Regex.Split(xx, "formatCode: 104, url:")(1)
-                        Dim mm As String
-                        mm = xx
-                        mm = mm.IndexOf("'}]", 1)
+                        Dim mm As Integer = xx.IndexOf("'}]", 1)
                         xx = xx.Remove(mm, xx.Length - mm)
                         xx = xx.Replace(" '", "")
                         xx = xx.Replace("\x2f", "/")
@@ -543,9 +511,7 @@ Public Class main
                         Dim oo As String
                         oo = n
                         oo = System.Text.RegularExpressions.Regex.Split(oo, "formatCode: 103, url:")(1)
-                        Dim qw As String
-                        qw = oo
-                        qw = qw.IndexOf("'}]", 1)
+                        Dim qw As Integer = oo.IndexOf("'}]", 1)
                         oo = oo.Remove(qw, oo.Length - qw)
                         oo = oo.Replace(" '", "")
                         oo = oo.Replace("\x2f", "/")
@@ -567,9 +533,7 @@ Public Class main
                         Dim bb As String
                         bb = n
                         bb = System.Text.RegularExpressions.Regex.Split(bb, "formatCode: 1002, url:")(1)
-                        Dim nm As String
-                        nm = bb
-                        nm = nm.IndexOf("'},", 1)
+                        Dim nm As Integer = bb.IndexOf("'},", 1)
                         bb = bb.Remove(nm, bb.Length - nm)
                         bb = bb.Replace(" '", "")
                         bb = bb.Replace("\x2f", "/")
@@ -589,9 +553,7 @@ Public Class main
                         Dim hh As String
                         hh = n
                         hh = System.Text.RegularExpressions.Regex.Split(hh, "formatCode: 1003, url:")(1)
-                        Dim bb As String
-                        bb = hh
-                        bb = bb.IndexOf("'},", 1)
+                        Dim bb As Integer = hh.IndexOf("'},", 1)
                         hh = hh.Remove(bb, hh.Length - bb)
                         hh = hh.Replace(" '", "")
                         hh = hh.Replace("\x2f", "/")
@@ -664,9 +626,7 @@ Public Class main
                     Dim k As String
                     k = n
                     k = System.Text.RegularExpressions.Regex.Split(k, "formatCode: 101, url:")(1)
-                    Dim li As String
-                    li = k
-                    li = li.IndexOf("'},", 1)
+                    Dim li As Integer = k.IndexOf("'},", 1)
                     k = k.Remove(li, k.Length - li)
                     k = k.Replace(" '", "")
                     k = k.Replace("\x2f", "/")
@@ -685,9 +645,7 @@ Public Class main
                     Dim l As String
                     l = n
                     l = System.Text.RegularExpressions.Regex.Split(l, "formatCode: 102, url:")(1)
-                    Dim li As String
-                    li = l
-                    li = li.IndexOf("'},", 1)
+                    Dim li As Integer = l.IndexOf("'},", 1)
                     l = l.Remove(li, l.Length - li)
                     l = l.Replace(" '", "")
                     l = l.Replace("\x2f", "/")
@@ -708,9 +666,7 @@ Public Class main
                         Dim l As String
                         l = n
                         l = System.Text.RegularExpressions.Regex.Split(l, "formatCode: 103, url:")(1)
-                        Dim li As String
-                        li = l
-                        li = li.IndexOf("'},", 1)
+                        Dim li As Integer = l.IndexOf("'},", 1)
                         l = l.Remove(li, l.Length - li)
                         l = l.Replace(" '", "")
                         l = l.Replace("\x2f", "/")
@@ -729,9 +685,7 @@ Public Class main
                         Dim l As String
                         l = n
                         l = System.Text.RegularExpressions.Regex.Split(l, "formatCode: 104, url:")(1)
-                        Dim li As String
-                        li = l
-                        li = li.IndexOf("'}]", 1)
+                        Dim li As Integer = l.IndexOf("'}]", 1)
                         l = l.Remove(li, l.Length - li)
                         l = l.Replace(" '", "")
                         l = l.Replace("\x2f", "/")
@@ -751,9 +705,7 @@ Public Class main
                         Dim l As String
                         l = n
                         l = System.Text.RegularExpressions.Regex.Split(l, "formatCode: 103, url:")(1)
-                        Dim li As String
-                        li = l
-                        li = li.IndexOf("'}]", 1)
+                        Dim li As Integer = l.IndexOf("'}]", 1)
                         l = l.Remove(li, l.Length - li)
                         l = l.Replace(" '", "")
                         l = l.Replace("\x2f", "/")
@@ -775,9 +727,7 @@ Public Class main
                     Dim l As String
                     l = n
                     l = System.Text.RegularExpressions.Regex.Split(l, "formatCode: 1002, url:")(1)
-                    Dim li As String
-                    li = l
-                    li = li.IndexOf("'},", 1)
+                    Dim li As Integer = l.IndexOf("'},", 1)
                     l = l.Remove(li, l.Length - li)
                     l = l.Replace(" '", "")
                     l = l.Replace("\x2f", "/")
@@ -797,9 +747,7 @@ Public Class main
                     Dim l As String
                     l = n
                     l = System.Text.RegularExpressions.Regex.Split(l, "formatCode: 1003, url:")(1)
-                    Dim li As String
-                    li = l
-                    li = li.IndexOf("'},", 1)
+                    Dim li As Integer = l.IndexOf("'},", 1)
                     l = l.Remove(li, l.Length - li)
                     l = l.Replace(" '", "")
                     l = l.Replace("\x2f", "/")
@@ -824,9 +772,7 @@ Public Class main
                 Dim turn As String
                 turn = n
                 turn = System.Text.RegularExpressions.Regex.Split(turn, "<h1 class=""videoTitle"">")(1)
-                Dim nm As String
-                nm = turn
-                nm = nm.IndexOf("</h1>", 1)
+                Dim nm As Integer = turn.IndexOf("</h1>", 1)
                 turn = turn.Remove(nm, turn.Length - nm)
                 vidtitle.Text = turn
 
@@ -835,9 +781,7 @@ Public Class main
                 ' This value uses lowercase hex, so the replacements are lowercase. Replace is
                 ' case-sensitive, so an uppercase "%2F" here would stay encoded.
                 codes = System.Text.RegularExpressions.Regex.Split(codes, "videoUrl=")(1)
-                Dim number As String
-                number = codes
-                number = number.IndexOf("&pageUrl", 1)
+                Dim number As Integer = codes.IndexOf("&pageUrl", 1)
                 codes = codes.Remove(number, codes.Length - number)
                 codes = codes.Replace("%25", "%")
                 codes = codes.Replace("%2c", ",")
@@ -858,18 +802,14 @@ Public Class main
                 Dim turn As String
                 turn = n
                 turn = System.Text.RegularExpressions.Regex.Split(turn, "<title>")(1)
-                Dim nm As String
-                nm = turn
-                nm = nm.IndexOf("</title>", 1)
+                Dim nm As Integer = turn.IndexOf("</title>", 1)
                 turn = turn.Remove(nm, turn.Length - nm)
                 vidtitle.Text = turn
 
                 Dim codes As String
                 codes = n
                 codes = System.Text.RegularExpressions.Regex.Split(codes, "video src=""")(1)
-                Dim number As String
-                number = codes
-                number = number.IndexOf("""", 1)
+                Dim number As Integer = codes.IndexOf("""", 1)
                 codes = codes.Remove(number, codes.Length - number)
                 cmb_quality.Items.Add("mp4-High Quality-funny or die")
                 Label11.Text = codes
@@ -884,23 +824,19 @@ Public Class main
 
                 l = n
                 l = System.Text.RegularExpressions.Regex.Split(l, "<title>")(1)
-                Dim nm As String
-                nm = l
-                nm = nm.IndexOf("</title>", 1)
+                Dim nm As Integer = l.IndexOf("</title>", 1)
                 l = l.Remove(nm, l.Length - nm)
                 vidtitle.Text = l
 
                 If n.IndexOf("highDefinitionMP4") >= 0 Then
                     Dim codes As String
                     codes = n
-                    Dim number As String
                     ' The split marker is the percent-encoded JSON up to the MP4 mediaURL value.
                     ' It must match the page exactly, including the fixed false and 0 values.
                     codes = System.Text.RegularExpressions.Regex.Split(codes, "mediaData=%7B%22MP4%22%3A%7B%22jpn%22%3Afalse%2C%22buffer%22%3A0%2C%22bitRate%22%3A0%2C%22mediaURL%22%3A%22")(1)
-                    number = codes
                     ' The standard URL ends where the highDefinitionMP4 object starts, so this cut
                     ' works only on pages that have that object.
-                    number = number.IndexOf("%22%7D%2C%22highDefinitionMP4", 1)
+                    Dim number As Integer = codes.IndexOf("%22%7D%2C%22highDefinitionMP4", 1)
                     codes = codes.Remove(number, codes.Length - number)
 
                     codes = codes.Replace("%25", "%")
@@ -922,10 +858,8 @@ Public Class main
 
                     Dim codes2 As String
                     codes2 = n
-                    Dim number2 As String
                     codes2 = System.Text.RegularExpressions.Regex.Split(codes2, "highDefinitionMP4%22%3A%7B%22jpn%22%3Afalse%2C%22buffer%22%3A0%2C%22bitRate%22%3A0%2C%22mediaURL%22%3A%22")(1)
-                    number2 = codes2
-                    number2 = number2.IndexOf("%22%7D%7D&postRollContentUR", 1)
+                    Dim number2 As Integer = codes2.IndexOf("%22%7D%7D&postRollContentUR", 1)
                     codes2 = codes2.Remove(number2, codes2.Length - number2)
 
                     codes2 = codes2.Replace("%25", "%")
@@ -945,12 +879,10 @@ Public Class main
 
                     Dim codes2 As String
                     codes2 = n
-                    Dim number2 As String
                     codes2 = System.Text.RegularExpressions.Regex.Split(codes2, "mediaData=%7B%22MP4%22%3A%7B%22jpn%22%3Afalse%2C%22buffer%22%3A0%2C%22bitRate%22%3A0%2C%22mediaURL%22%3A%22")(1)
-                    number2 = codes2
                     ' Without the HD object the standard MP4 object is the last one, so the cut
                     ' uses the marker that closes the whole mediaData value.
-                    number2 = number2.IndexOf("%22%7D%7D&postRollContentUR", 1)
+                    Dim number2 As Integer = codes2.IndexOf("%22%7D%7D&postRollContentUR", 1)
                     codes2 = codes2.Remove(number2, codes2.Length - number2)
 
                     codes2 = codes2.Replace("%25", "%")
@@ -985,9 +917,7 @@ Public Class main
                 Dim k As String
                 k = s
                 k = System.Text.RegularExpressions.Regex.Split(k, """file"",""")(1)
-                Dim number As String
-                number = k
-                number = number.IndexOf("""" + ")", 1)
+                Dim number As Integer = k.IndexOf("""" + ")", 1)
                 k = k.Remove(number, k.Length - number)
                 cmb_quality.Items.Add("flv-High Quality-Adult Video Site")
                 Label11.Text = k
@@ -1011,9 +941,7 @@ Public Class main
                 Dim l As String
                 l = y
                 l = System.Text.RegularExpressions.Regex.Split(l, "flv_url=")(1)
-                Dim number As String
-                number = l
-                number = number.IndexOf("&amp", 1)
+                Dim number As Integer = l.IndexOf("&amp", 1)
                 l = l.Remove(number, l.Length - number)
                 l = l.Replace("%25", "%")
                 l = l.Replace("%2C", ",")
@@ -1461,9 +1389,7 @@ Public Class main
 
                     Dim z As String
                     z = System.Text.RegularExpressions.Regex.Split(d, "video_src"", """)(1)
-                    Dim j As String
-                    j = z
-                    j = j.IndexOf("""", 1)
+                    Dim j As Integer = z.IndexOf("""", 1)
                     z = z.Remove(j, z.Length - j)
                     z = z.Replace("\u0025", "%")
                     z = z.Replace("%252C", ",")
@@ -1480,9 +1406,7 @@ Public Class main
 
                     Dim link As String
                     link = System.Text.RegularExpressions.Regex.Split(d, "lowqual_src"", """)(1)
-                    Dim index2 As String
-                    index2 = link
-                    index2 = index2.IndexOf("""", 1)
+                    Dim index2 As Integer = link.IndexOf("""", 1)
                     link = link.Remove(index2, link.Length - index2)
                     link = link.Replace("\u0025", "%")
                     link = link.Replace("%252C", ",")
@@ -1496,9 +1420,7 @@ Public Class main
 
                     Dim link1 As String
                     link1 = System.Text.RegularExpressions.Regex.Split(d, "highqual_src"", """)(1)
-                    Dim index1 As String
-                    index1 = link1
-                    index1 = index1.IndexOf("""", 1)
+                    Dim index1 As Integer = link1.IndexOf("""", 1)
                     link1 = link1.Remove(index1, link1.Length - index1)
                     link1 = link1.Replace("\u0025", "%")
                     link1 = link1.Replace("%252C", ",")
@@ -1655,9 +1577,7 @@ Public Class main
             ' between the advertiserlinks tags, each separated by "*". A trailing "*" yields an
             ' empty last item.
             banners = System.Text.RegularExpressions.Regex.Split(banners, "<advertiserbanners>")(1)
-            Dim number As String
-            number = banners
-            number = number.IndexOf("</advertiserbanners>", 1)
+            Dim number As Integer = banners.IndexOf("</advertiserbanners>", 1)
             banners = banners.Remove(number, banners.Length - number)
             Dim bannerlist As String() = banners.Split("*"c)
             For Each banner As String In bannerlist
@@ -1669,9 +1589,7 @@ Public Class main
             Dim adlinks As String
             adlinks = html
             adlinks = System.Text.RegularExpressions.Regex.Split(adlinks, "<advertiserlinks>")(1)
-            Dim number1 As String
-            number1 = adlinks
-            number1 = number1.IndexOf("</advertiserlinks>", 1)
+            Dim number1 As Integer = adlinks.IndexOf("</advertiserlinks>", 1)
             adlinks = adlinks.Remove(number1, adlinks.Length - number1)
             Dim linklist As String() = adlinks.Split("*"c)
             For Each adlink As String In linklist

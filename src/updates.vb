@@ -27,11 +27,10 @@ Public Class updates
             ' Keeps the text after the first "updates: ". A page with no marker, or no page at
             ' all, throws into the Catch below.
             str = Regex.Split(str, "updates: ")(1)
-            Dim str2 As String = str
-            str2 = str2.IndexOf(":::Last Updated:", 1)
+            Dim number As Integer = str.IndexOf(":::Last Updated:", 1)
             ' Cuts from the marker to the end: a marker at index 12 keeps characters 0-11. A
             ' missing marker gives -1 and Remove throws.
-            str = str.Remove(CInt(str2), CInt(str.Length - str2))
+            str = str.Remove(number, str.Length - number)
             RichTextBox1.Text = str
         Catch ex As Exception
             RichTextBox1.Text = "Connection failed"

@@ -1,10 +1,10 @@
 ''' <summary>
 ''' Downloads one stream into the download folder as videotitle.format while the bar shows its
-''' progress, then hands the file on to the converter when an output format was chosen (flag).
+''' progress, then hands the file on to the converter when an output format was chosen.
 ''' </summary>
 Public Class downloader
 
-    Dim flag As Boolean
+    Dim convertafter As Boolean
     Dim path As String
     Dim conversion As String
     Dim format As String
@@ -12,9 +12,9 @@ Public Class downloader
     Dim file As String
     Private WithEvents client As New System.Net.WebClient
 
-    Public Sub New(ByVal flag As Boolean, ByVal path As String, ByVal conversion As String, ByVal format As String, ByVal videotitle As String)
+    Public Sub New(ByVal convertafter As Boolean, ByVal path As String, ByVal conversion As String, ByVal format As String, ByVal videotitle As String)
         InitializeComponent()
-        Me.flag = flag
+        Me.convertafter = convertafter
         Me.path = path
         Me.conversion = conversion
         Me.format = format
@@ -43,7 +43,7 @@ Public Class downloader
         End If
         ProgressBar1.Value = ProgressBar1.Maximum
         lbl_status.Text = "Download complete"
-        If flag Then
+        If convertafter Then
             Dim c = New converter(file, conversion, format, videotitle)
             c.Show()
         End If

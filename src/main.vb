@@ -10,7 +10,7 @@ Public Class main
     ''' </summary>
     Dim format As String = String.Empty
     Dim conversion As String
-    Dim flag As Boolean
+    Dim convertafter As Boolean
     Dim showfilespath As String
     Dim videotitle As String
     Dim fpath As String
@@ -1062,9 +1062,9 @@ Public Class main
 
         ' Any cmb_format choice other than "No conversion" asks for a conversion.
         If cmb_format.Text = "No conversion" Then
-            flag = False
+            convertafter = False
         Else
-            flag = True
+            convertafter = True
         End If
 
         Dim path As String = String.Empty
@@ -1288,7 +1288,7 @@ Public Class main
         conversion = cmb_format.Text
 
 
-        Dim d = New downloader(flag, path, conversion, format, videotitle)
+        Dim d = New downloader(convertafter, path, conversion, format, videotitle)
 
         d.Show()
     End Sub
